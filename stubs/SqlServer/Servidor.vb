@@ -74,15 +74,13 @@ Module Servidor
     'COLMETADATA with every column as NVARCHAR, a ROW token per row, and DONE with the row count.
     Private Sub Filas(w As BinaryWriter, lector As SqliteDataReader)
         Dim cuenta As Long = 0
-        If lector.FieldCount > 0 Then
-            w.Write(CByte(&H81)) : w.Write(CUShort(lector.FieldCount))
-            For i = 0 To lector.FieldCount - 1
-                w.Write(0) : w.Write(CUShort(1))
-                w.Write(New Byte() {&HE7, &H40, &H1F, 9, 4, &HD0, 0, &H34})
-                Dim nombre = Encoding.Unicode.GetBytes(lector.GetName(i))
-                w.Write(CByte(nombre.Length \ 2)) : w.Write(nombre)
-            Next
-        End If
+        w.Write(CByte(&H81)) : w.Write(CUShort(lector.FieldCount))
+        For i = 0 To lector.FieldCount - 1
+            w.Write(0) : w.Write(CUShort(1))
+            w.Write(New Byte() {&HE7, &H40, &H1F, 9, 4, &HD0, 0, &H34})
+            Dim nombre = Encoding.Unicode.GetBytes(lector.GetName(i))
+            w.Write(CByte(nombre.Length \ 2)) : w.Write(nombre)
+        Next
         While lector.Read()
             w.Write(CByte(&HD1))
             For i = 0 To lector.FieldCount - 1
@@ -95,7 +93,7 @@ Module Servidor
             Next
             cuenta += 1
         End While
-        Fin(w, &H10, If(lector.FieldCount > 0, cuenta, Math.Max(lector.RecordsAffected, 0)))
+        Fin(w, &H10, cuenta)
     End Sub
 
     Private Sub EnviarError(w As BinaryWriter, numero As Integer, clase As Byte, texto As String)
