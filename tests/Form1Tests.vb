@@ -4,16 +4,19 @@ Imports System.Threading
 Imports System.Windows.Forms
 Imports Xunit
 
-'Form1 as the program makes it (its default instance, per thread), on an STA thread of the test's own.
-'The login tests need the SqlServer stand-in on localhost with tests/usuarios.csv loaded (tests/run).
+'Form1 as the program makes it (its default instance), on an STA thread of the test's own.
+'The login tests need the SqlServer stand-in with tests/usuarios.csv (tests/run).
 Public Class Form1Tests
 
-    Private Shared Sub EnVentana(prueba As Action(Of Form1))
+    Private Shared Sub EnVentana(prueba As Action(Of Form1), Optional usuario As String = "", Optional passwd As String = "", Optional servidor As String = "")
         Dim fallo As Exception = Nothing
         Dim hilo As New Thread(Sub()
                                    Try
                                        Dim ventana = My.MyProject.Forms.Form1
                                        ventana.Show()
+                                       ventana.Controls("txt_user").Text = usuario
+                                       ventana.Controls("txt_passwd").Text = passwd
+                                       ventana.Controls("txt_server").Text = servidor
                                        prueba(ventana)
                                    Catch ex As Exception
                                        fallo = ex
@@ -40,12 +43,6 @@ Public Class Form1Tests
         reloj.Stop()
         Return textos
     End Function
-
-    Private Shared Sub Escribir(ventana As Form1, usuario As String, passwd As String, servidor As String)
-        ventana.Controls("txt_user").Text = usuario
-        ventana.Controls("txt_passwd").Text = passwd
-        ventana.Controls("txt_server").Text = servidor
-    End Sub
 
     <Fact>
     Public Sub VerContraseñaMuestraYOcultaLaContraseña()
@@ -74,45 +71,37 @@ Public Class Form1Tests
                   End Sub)
     End Sub
 
-    'A single message: it never got as far as connecting to the server that was typed.
+    'One message only: it never connects to the server typed.
     <Fact>
     Public Sub IniciarConUnCampoVacioPideTodosLosDatos()
-        EnVentana(Sub(ventana)
-                      Escribir(ventana, "ana", "", "localhost")
-                      Assert.Equal({"Ingrese todos los datos"}, Pulsar(ventana, "btn_iniciar"))
-                  End Sub)
+        EnVentana(Sub(ventana) Assert.Equal({"Ingrese todos los datos"}, Pulsar(ventana, "btn_iniciar")), "ana", "", "localhost")
     End Sub
 
-    'luis is the table's second row; closing Form2 ends the program, Form1 too.
+    'luis is the second row; closing Form2 closes Form1 too.
     <Fact>
     Public Sub IniciarConUsuarioYContraseñaBuenosAbreForm2()
         EnVentana(Sub(ventana)
-                      Escribir(ventana, "luis", "clave_luis", "localhost")
                       Assert.Equal({"Bienvenido luis"}, Pulsar(ventana, "btn_iniciar"))
                       Dim siguiente = Application.OpenForms.OfType(Of Form2).Single()
                       Assert.True(siguiente.Visible)
                       Assert.False(ventana.Visible)
                       siguiente.Close()
                       Assert.True(ventana.IsDisposed)
-                  End Sub)
+                  End Sub, "luis", "clave_luis", "localhost")
     End Sub
 
-    'ana with the password of the other row.
+    'ana with the other row's password.
     <Fact>
     Public Sub IniciarConContraseñaAjenaNoEntra()
         EnVentana(Sub(ventana)
-                      Escribir(ventana, "ana", "clave_luis", "localhost")
                       Assert.Equal({"Usuario o contraseña incorrectos"}, Pulsar(ventana, "btn_iniciar"))
                       Assert.True(ventana.Visible)
                       Assert.Empty(Application.OpenForms.OfType(Of Form2))
-                  End Sub)
+                  End Sub, "ana", "clave_luis", "localhost")
     End Sub
 
     <Fact>
     Public Sub IniciarSinServidorAvisaQueNoSeConecto()
-        EnVentana(Sub(ventana)
-                      Escribir(ventana, "ana", "clave_ana", "localhost\NOEXISTE")
-                      Assert.Equal({"El sistema no se conectó a la base de datos" & vbCrLf & "Verifique que el servidor exista"}, Pulsar(ventana, "btn_iniciar"))
-                  End Sub)
+        EnVentana(Sub(ventana) Assert.Equal({"El sistema no se conectó a la base de datos" & vbCrLf & "Verifique que el servidor exista"}, Pulsar(ventana, "btn_iniciar")), "ana", "clave_ana", "localhost\NOEXISTE")
     End Sub
 End Class
