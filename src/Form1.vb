@@ -29,7 +29,9 @@ Public Class Form1
         server = txt_server.Text
         conexion = New SqlConnection("server=" & server & "; database=Usuarios; integrated security=true")
         Dim comando As SqlCommand = conexion.CreateCommand
-        comando.CommandText = "SELECT * FROM Usuarios"
+        comando.CommandText = "SELECT * FROM Usuarios WHERE usuario = @usuario AND passwd = @passwd"
+        comando.Parameters.AddWithValue("@usuario", txt_user.Text)
+        comando.Parameters.AddWithValue("@passwd", txt_passwd.Text)
         conexion.Open()
         reader = comando.ExecuteReader()
 

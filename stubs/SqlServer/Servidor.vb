@@ -1,6 +1,6 @@
 ' Stand-in for SQL Server, which can't be had here: not SQL Server. It speaks just the TDS that
-' Mono's SqlClient sends (PRELOGIN, LOGIN7 with integrated security, SQL batch), accepts every login
-' without checking it (it stands in for Windows sign-in too), and hands each batch to SQLite.
+' Mono's SqlClient sends (PRELOGIN, LOGIN7 with integrated security, sp_executesql), accepts every login
+' without checking it (it stands in for Windows sign-in too), and hands each query to SQLite.
 ' Usage: SqlServer <folder of the <database>.db files> [port, 1433 if not given]
 Imports System.IO
 Imports System.Net
@@ -22,7 +22,7 @@ Module Servidor
         Loop
     End Sub
 
-    'One connection: PRELOGIN, LOGIN7, then SQL batches until the client leaves.
+    'One connection: PRELOGIN, LOGIN7, then queries until the client leaves.
     Private Sub Atender(cliente As TcpClient)
         Dim base As SqliteConnection = Nothing
         Try
@@ -41,6 +41,7 @@ Module Servidor
                             If File.Exists(archivo) Then
                                 base = New SqliteConnection("Data Source=" & archivo)
                                 base.Open()
+                                w.Write(New Byte() {&HE3, 8, 0, 7, 5, 9, 4, &HD0, 0, &H34, 0}) 'ENVCHANGE: the collation, for the parameters
                                 Dim programa = Encoding.Unicode.GetBytes("SqlServer")
                                 w.Write(CByte(&HAD)) : w.Write(CUShort(10 + programa.Length))
                                 w.Write(New Byte() {1, &H74, 0, 0, 4, programa.Length \ 2}) : w.Write(programa)
@@ -49,10 +50,19 @@ Module Servidor
                             Else
                                 EnviarError(w, 4060, 11, "Cannot open database """ & nombre & """ requested by the login. The login failed.")
                             End If
-                        Case &H1 'SQL batch: ALL_HEADERS (its length in its first 4 bytes), then the text
-                            Dim inicio = BitConverter.ToInt32(mensaje, 0)
+                        Case &H3 'RPC sp_executesql: ALL_HEADERS (its length in its first 4 bytes), ProcID and flags,
+                            'then NVARCHAR parameters: the text, the declarations, then each value by name
+                            Dim pos = BitConverter.ToInt32(mensaje, 0) + 6
                             Dim comando = base.CreateCommand()
-                            comando.CommandText = Encoding.Unicode.GetString(mensaje, inicio, mensaje.Length - inicio)
+                            Dim n = 0
+                            While pos < mensaje.Length
+                                Dim nombre = Encoding.Unicode.GetString(mensaje, pos + 1, mensaje(pos) * 2)
+                                pos += mensaje(pos) * 2 + 10
+                                Dim valor = Encoding.Unicode.GetString(mensaje, pos + 2, BitConverter.ToUInt16(mensaje, pos))
+                                pos += 2 + BitConverter.ToUInt16(mensaje, pos)
+                                If n = 0 Then comando.CommandText = valor Else If n > 1 Then comando.Parameters.AddWithValue(nombre, valor)
+                                n += 1
+                            End While
                             Try
                                 Using lector = comando.ExecuteReader()
                                     Filas(w, lector)
