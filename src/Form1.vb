@@ -43,6 +43,7 @@ Public Class Form1
                 login = True
             End If
         Loop
+        conexion.Close()
 
         'INICIAR SESIÓN BIEN O MAL
         If login = True Then
@@ -55,6 +56,7 @@ Public Class Form1
         Return
 
 erro_load:
+        conexion.Close()
         MsgBox("El sistema no se conectó a la base de datos" & Chr(13) & Chr(10) & "Verifique que el servidor exista", 48, "Conexion SQL")
 
     End Sub

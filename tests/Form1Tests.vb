@@ -90,11 +90,12 @@ Public Class Form1Tests
                   End Sub, "luis", "clave_luis", "localhost")
     End Sub
 
-    'ana with the other row's password.
+    'ana with the other row's password; the connection is closed after the query.
     <Fact>
     Public Sub IniciarConContraseñaAjenaNoEntra()
         EnVentana(Sub(ventana)
                       Assert.Equal({"Usuario o contraseña incorrectos"}, Pulsar(ventana, "btn_iniciar"))
+                      Assert.Equal("Closed", GetType(Form1).GetField("conexion", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ventana).State.ToString())
                       Assert.True(ventana.Visible)
                       Assert.Empty(Application.OpenForms.OfType(Of Form2))
                   End Sub, "ana", "clave_luis", "localhost")
