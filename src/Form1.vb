@@ -51,24 +51,24 @@ Public Class Form1
             Form2.Show()
             Me.Hide()
         Else
-            MsgBox("Usuario o contraseña incorrectos", 48, "SQL Conexión")
+            MsgBox("Usuario o contraseña incorrectos", vbExclamation, "SQL Conexión")
         End If
         Return
 
 erro_load:
         conexion.Close()
-        MsgBox("El sistema no se conectó a la base de datos" & Chr(13) & Chr(10) & "Verifique que el servidor exista", 48, "Conexion SQL")
+        MsgBox("El sistema no se conectó a la base de datos" & vbCrLf & "Verifique que el servidor exista", vbExclamation, "Conexion SQL")
 
     End Sub
 
     Private Sub btn_salir_Click(sender As Object, e As EventArgs) Handles btn_salir.Click
-        If MsgBox("¿Seguro que quiere salir?", 4 + 64, "Conexión SQL") = vbYes Then
+        If MsgBox("¿Seguro que quiere salir?", vbYesNo + vbInformation, "Conexión SQL") = vbYes Then
             Me.Close()
             Form2.Close()
         End If
     End Sub
 
     Private Sub btn_about_Click(sender As Object, e As EventArgs) Handles btn_about.Click
-        MsgBox("Aplicación creada por: Carlos Ruiz Mora 12-2B 2024", 64, "Conexión SQL")
+        MsgBox("Aplicación creada por: Carlos Ruiz Mora 12-2B 2024", vbInformation, "Conexión SQL")
     End Sub
 End Class
